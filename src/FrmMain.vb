@@ -404,8 +404,8 @@ Public Class FrmMain
             Return sFile
         End If
 
-        'C:\***** と \***** + :で判別する
-        If sFile.Substring(1, 1) = ":" Then
+        'C:\***** と \***** + :で判別する（/***** もフルパス）
+        If sFile.Substring(1, 1) = ":" Or sFile.StartsWith("/") Then
             Return sFile
         End If
 
