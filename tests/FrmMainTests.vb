@@ -83,15 +83,17 @@ Public Class FrmMainTests
 
     <Fact>
     Public Sub StartOnBareNameUsesProgramFolder()
-        Dim sName As String = Path.GetFileName(dir) & ".txt"
-        File.Copy(Source("log.txt"), Path.Combine(KSPMyAppDir(), sName))
+        Dim sName As String = Path.GetFileName(dir)
+        Dim sFrom As String = Path.Combine(KSPMyAppDir(), sName & ".txt")
+        Dim sRes As String = Path.Combine(KSPMyAppDir(), sName & "_RES.txt")
+        File.Copy(Source("log.txt"), sFrom)
         Try
-            Start(sName, True, "warning")
+            Start(sName & ".txt", True, "warning")
 
-            AssertRes(Path.Combine(KSPMyAppDir(), Path.GetFileName(dir) & "_RES.txt"), "warning disk")
+            AssertRes(sRes, "warning disk")
         Finally
-            File.Delete(Path.Combine(KSPMyAppDir(), sName))
-            File.Delete(Path.Combine(KSPMyAppDir(), Path.GetFileName(dir) & "_RES.txt"))
+            File.Delete(sFrom)
+            File.Delete(sRes)
         End Try
     End Sub
 
