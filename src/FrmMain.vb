@@ -209,35 +209,37 @@ Public Class FrmMain
         DoClearListbox()
 
         '読込と書込を行う
-        Dim sr As New StreamReader(sFROM, encSjis)
+        Using sr As New StreamReader(sFROM, encSjis)
 
-        '確認
-        Dim sw As New StreamWriter(sTO, bAPPEND, encSjis)
+            '確認
+            Using sw As New StreamWriter(sTO, bAPPEND, encSjis)
 
-        '終端まで繰り返す
-        While (sr.Peek() > -1)
-            '一行読み出し
-            s1Line = sr.ReadLine()
+                '終端まで繰り返す
+                While (sr.Peek() > -1)
+                    '一行読み出し
+                    s1Line = sr.ReadLine()
 
-            '加工する
+                    '加工する
 
-            b1Line = DoCheckConv(s1Line)
+                    b1Line = DoCheckConv(s1Line)
 
-            ' An empty result means "drop". Blank source lines and non-matching lines are both
-            ' skipped, even when no filter is set.
-            If b1Line <> "" Then
-                '書き込み
-                sw.WriteLine(b1Line)
-                DoAddListBox(b1Line)
-            End If
+                    ' An empty result means "drop". Blank source lines and non-matching lines are both
+                    ' skipped, even when no filter is set.
+                    If b1Line <> "" Then
+                        '書き込み
+                        sw.WriteLine(b1Line)
+                        DoAddListBox(b1Line)
+                    End If
 
-        End While
+                End While
 
 
-        'ファイルを閉じる
-        sr.Close()
-        '更新を閉じる
-        sw.Close()
+                'ファイルを閉じる
+                sr.Close()
+                '更新を閉じる
+                sw.Close()
+            End Using
+        End Using
 
     End Sub
 
@@ -373,20 +375,25 @@ Public Class FrmMain
 
         'ドラッグ・ドロップの場合はフルパス名で来るがファイル参照ボタンからの場合は
         'ファイル名のみで来るため必要に応じてフルパス名化する。
-        Dim aRES As Integer = DoGetScreen()
-        If aRES < 0 Then
-            Exit Sub
-        End If
+        Try
+            Dim aRES As Integer = DoGetScreen()
+            If aRES < 0 Then
+                Exit Sub
+            End If
 
-        ' The work runs on the UI thread. The button is re-enabled only after both files are
-        ' closed.
-        btnStart.Enabled = False
-        'フルパス化
-        Loc_sFrom = DoMakeFullPath(Loc_sFrom)
-        Loc_sTo = DoMakeFullPath(Loc_sTo)
+            ' The work runs on the UI thread. A path that cannot be read or written is reported, and
+            ' the button is re-enabled after both files are closed.
+            btnStart.Enabled = False
+            'フルパス化
+            Loc_sFrom = DoMakeFullPath(Loc_sFrom)
+            Loc_sTo = DoMakeFullPath(Loc_sTo)
 
-        DoTextProc(Loc_sTo, Loc_sFrom)
-        btnStart.Enabled = True
+            DoTextProc(Loc_sTo, Loc_sFrom)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Me.Text)
+        Finally
+            btnStart.Enabled = True
+        End Try
 
     End Sub
     '

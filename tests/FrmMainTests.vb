@@ -98,6 +98,24 @@ Public Class FrmMainTests
     End Sub
 
     <Fact>
+    Public Sub StartOnMissingFileReportsItAndKeepsStartEnabled()
+        Dim sTitle As String = ""
+        Dim closer As New Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot frm).ToArray()
+                                        sTitle = f.Text
+                                        f.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        Start(Path.Combine(dir, "missing.txt"), True, "error")
+        closer.Dispose()
+
+        Assert.Equal(frm.Text, sTitle)
+        Assert.True(frm.btnStart.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub DropTakesAnExistingFileOnly()
         Dim sFile As String = Source("log.txt")
         Dim Drag = Function(data As IDataObject) New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
