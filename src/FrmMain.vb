@@ -308,7 +308,7 @@ Public Class FrmMain
         Return 0
 
     End Function
-    Private Sub txtLICFILE_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFrom.DragDrop
+    Private Sub txtFrom_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFrom.DragDrop
 
         Dim uris() As String = CType(e.Data.GetData(DataFormats.FileDrop, False), String())
 
@@ -321,7 +321,7 @@ Public Class FrmMain
 
     End Sub
 
-    Private Sub txtLICFILE_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFrom.DragEnter
+    Private Sub txtFrom_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFrom.DragEnter
 
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             ' ファイルがドラッグされている場合
