@@ -1,4 +1,4 @@
-Module ModMainvb
+Module ModMain
 	Public G_DEBUG0 As Integer = 0
 
 	''' <summary>
