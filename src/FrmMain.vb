@@ -314,9 +314,9 @@ Public Class FrmMain
 
         ' Only the first dropped file is used, and a path that does not exist leaves the box
         ' unchanged.
-        If File.Exists(uris(0).ToString) Then
+        If File.Exists(uris(0)) Then
 
-            txtFrom.Text = uris(0).ToString
+            txtFrom.Text = uris(0)
         End If
 
     End Sub
