@@ -150,10 +150,9 @@ Public Class FrmMain
         Dim aStr As String = ""
         ' ReadLine is only called after Peek finds more data, so this line is never Nothing,
         ' though it can be empty.
-        Dim aLEN As Integer = s1Line.Length
 
         'Nullのときは、そのままで
-        If aLEN < 1 Then
+        If s1Line.Length < 1 Then
             Return aStr
         End If
 
@@ -365,9 +364,7 @@ Public Class FrmMain
     '
     Private Sub btnRefFrom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefFrom.Click
 
-        Dim aREF As String = DoReadTXTFile()
-
-        txtFrom.Text = aREF
+        txtFrom.Text = DoReadTXTFile()
 
     End Sub
     '
@@ -376,8 +373,7 @@ Public Class FrmMain
         'ドラッグ・ドロップの場合はフルパス名で来るがファイル参照ボタンからの場合は
         'ファイル名のみで来るため必要に応じてフルパス名化する。
         Try
-            Dim aRES As Integer = DoGetScreen()
-            If aRES < 0 Then
+            If DoGetScreen() < 0 Then
                 Exit Sub
             End If
 
@@ -425,7 +421,6 @@ Public Class FrmMain
 
         Dim aRES As String
         Dim sDir As String = ""
-        Dim sFN As String = ""
         Dim sFNONLY As String = ""
         Dim sEXT As String = ""
 
@@ -434,7 +429,6 @@ Public Class FrmMain
         End If
 
         sDir = Path.GetDirectoryName(sSrcFile)
-        sFN = Path.GetFileName(sSrcFile)
         sFNONLY = Path.GetFileNameWithoutExtension(sSrcFile)
         sEXT = Path.GetExtension(sSrcFile)
 
