@@ -200,7 +200,7 @@ Public Class FrmMain
         '　変換元とは別のエンコードを、第1引数に渡す
         Dim bAPPEND As Boolean = False
 
-        '追記→False   上書き→True
+        '追記→True   上書き→False
         bAPPEND = False
 
         ' The writer is opened with append False, so an existing "_RES" file is replaced on every
